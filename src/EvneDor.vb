@@ -163,6 +163,8 @@ Public Class EvneDor
         mQuery = mQuery & "and (a.stcktran is not null and a.stcktran>=1) "
         ' BETWEEN includes both end dates, formatted with sDtQuery.
         mQuery = mQuery & "and a.vochdate between '" & Format(mdatefm, sDtQuery) & "' and '" & Format(mdateto, sDtQuery) & "' "
+        ' Only the checked branches, whose codes sbranlist holds as "1,2".
+        mQuery = mQuery & "and find_in_set(a.brancode, @branlist) "
         ' The project filter is applied only when the combo shows text. The cleared state set in
         ' bindProjects means all projects.
         If Len(Trim(projdesc.Text)) > 0 Then
@@ -176,7 +178,13 @@ Public Class EvneDor
         mQuery = mQuery & "order by a.itemcode "
 
         dtTable = New DataTable("RptTable")
-        dtTable = getdataseq(dsnCompType, DBFunctions.dsnCompStr, mQuery)
+        dtTable = getdataseq(dsnCompType, DBFunctions.dsnCompStr, mQuery, New MySql.Data.MySqlClient.MySqlParameter("@branlist", sbranlist))
+        ' "0 as Rate" arrives as a whole-number column, so Rate is made a Double column before it is
+        ' filled.
+        Dim mRptTable As DataTable = dtTable.Clone()
+        mRptTable.Columns("Rate").DataType = GetType(Double)
+        mRptTable.Load(dtTable.CreateDataReader())
+        dtTable = mRptTable
 
         For Each mRow As DataRow In dtTable.Rows
             ' Rate is amount divided by quantity per item. For example, 250 / 10 gives 25.
