@@ -10,8 +10,7 @@ Module SessionModule
     ' sDTDefaultFMT is the pickers' format. sDtQuery is one that MySQL reads and CDate reads back.
     Public sDTDefaultFMT As String = "dd/MMM/yyyy"
     Public sDtQuery As String = "yyyy-MM-dd"
-    Public mdatefm As Date = Today
-    Public mdateto As Date = Today
+    Public mdatefm, mdateto As Date
     Public dtbranches As DataTable
     Public sbranlist As String = ""
     ' "" names the current year's tables. MySQL has no TOP, so no number is put in the lookups.
@@ -30,6 +29,8 @@ Module SessionModule
         sAccess = My.Settings.Access
         sStartupPath = Application.StartupPath
         sComponentPath = sStartupPath
+        mdatefm = Today
+        mdateto = Today
         dtbranches = getdata(dsnCompType, dsnCompStr, "select brancode,brandesc from adbranches order by brancode")
     End Sub
 End Module
