@@ -64,6 +64,7 @@ Public Class EvneDor
         cmdPrnt.Visible = cmdPrvw.Visible
         cmdPrvw.Enabled = True
         cmdPrnt.Enabled = cmdPrvw.Enabled
+        CompanyProfileToolStripMenuItem.Visible = AlowExport
 
         ' A missing or unreadable date file leaves mdatefm or mdateto unchanged.
         On Error Resume Next
@@ -213,7 +214,13 @@ Public Class EvneDor
     Private Sub cmdPrnt_Click(sender As Object, e As EventArgs) Handles cmdPrnt.Click
         WebBrowser1.ShowPrintDialog()
     End Sub
-    Private Sub cmdXLS_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmdXLS_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CompanyProfileToolStripMenuItem.Click
+        ' The statement is written as its HTML table, which Excel opens as a sheet. Before Show
+        ' there is nothing to write.
+        If dtTable Is Nothing Then Exit Sub
+        Using mDialog As New SaveFileDialog With {.Filter = "Excel (*.xls)|*.xls", .DefaultExt = "xls"}
+            If mDialog.ShowDialog(Me) = DialogResult.OK Then File.WriteAllText(mDialog.FileName, ConvertToHtmlFile(dtTable))
+        End Using
     End Sub
     Private Sub cmdPDF_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         RefrPrnt(4)

@@ -116,4 +116,50 @@ Public Class EvneDorTests
         End Using
         CollectionAssert.AreEqual({"dateto", "WebBrowser1"}, reached)
     End Sub
+
+    <Test> Sub ExportWritesTheShownStatementAsAnExcelSheet()
+        Reset(Rows)
+        Dim xls = Path.Combine(Path.GetTempPath(), "cogs.xls")
+        File.Delete(xls)
+        Using f As New EvneDor
+            f.Show()
+            f.BranAll.PerformClick()
+            Dim t = Shown(f, #12/1/2026#, #12/31/2026#)
+            Answer(xls, "{ENTER}")
+            f.CompanyProfileToolStripMenuItem.PerformClick()
+            Dim cells = Text.RegularExpressions.Regex.Matches(File.ReadAllText(xls), "<td[^>]*>(.*?)</td>").Cast(Of Text.RegularExpressions.Match).Select(Function(m) m.Groups(1).Value)
+            Dim expected = t.Columns.Cast(Of DataColumn).Select(Function(c) c.ColumnName).
+                Concat(t.Rows.Cast(Of DataRow).SelectMany(Function(r) r.ItemArray.Select(Function(v) v.ToString()))).
+                Concat({"", "", "Total : ", f.tbalqty.Text, "", f.tbalamnt.Text})
+            CollectionAssert.AreEqual(expected, cells)
+            Assert.AreEqual(3, t.Rows.Count)
+        End Using
+    End Sub
+
+    <Test> Sub ExportWritesNothingBeforeShowOnCancelOrWithoutTheRight()
+        Reset(Rows)
+        Dim xls = Path.Combine(Path.GetTempPath(), "cogs.xls")
+        File.Delete(xls)
+        Dim opened = False
+        Using f As New EvneDor
+            f.Show()
+            Using WhenShown(Of Form)(Sub(d)
+                                         opened = True
+                                         d.Close()
+                                     End Sub)
+                f.CompanyProfileToolStripMenuItem.PerformClick()
+            End Using
+            Assert.IsFalse(opened)
+            Shown(f, #12/1/2026#, #12/31/2026#)
+            WhenShown(Of Form)(Sub(d) d.Close())
+            f.CompanyProfileToolStripMenuItem.PerformClick()
+            Assert.IsFalse(File.Exists(xls))
+            Assert.IsTrue(f.CompanyProfileToolStripMenuItem.Available)
+        End Using
+        sAccess = "1111000"
+        Using f As New EvneDor
+            f.Show()
+            Assert.IsFalse(f.CompanyProfileToolStripMenuItem.Available)
+        End Using
+    End Sub
 End Class

@@ -41,20 +41,30 @@ Module TestDb
     End Function
 
     ''' <summary>
-    ''' Once a form of type T is shown, runs act on it from a timer, so that a test can answer a
+    ''' Once a form of type T is shown, runs act on the last shown one from a timer, so that a test can answer a
     ''' window opened with ShowDialog.
     ''' </summary>
-    Sub WhenShown(Of T As Form)(ByVal act As Action(Of T))
+    Function WhenShown(Of T As Form)(ByVal act As Action(Of T)) As Timer
         Dim tm As New Timer With {.Interval = 100}
         AddHandler tm.Tick, Sub()
-                                For Each f As Form In Application.OpenForms
-                                    If TypeOf f Is T AndAlso f.Visible Then
-                                        tm.Dispose()
-                                        act(DirectCast(f, T))
-                                        Return
-                                    End If
-                                Next
+                                Dim f = Application.OpenForms.OfType(Of T).LastOrDefault(Function(x) x.Visible)
+                                If f IsNot Nothing Then
+                                    tm.Dispose()
+                                    act(f)
+                                End If
                             End Sub
         tm.Start()
+        Return tm
+    End Function
+
+    ''' <summary>
+    ''' Answers the window that is opened next with keys, one string a tick.
+    ''' </summary>
+    Sub Answer(ByVal ParamArray keys() As String)
+        If keys.Length = 0 Then Return
+        WhenShown(Of Form)(Sub(d)
+                               SendKeys.Send(keys(0))
+                               Answer(keys.Skip(1).ToArray())
+                           End Sub)
     End Sub
 End Module
