@@ -64,7 +64,6 @@ Public Class FindStck
 
         DataGridView1.DataSource = dtHelpData.DefaultView
         SetupGrid()
-        TextBox1.Text = ""
         TextBox2.Text = "" 'Temp Textbox For Holding Current DataGrid Row No. RefNo Value
         TextBox3.Text = ""
         With DataGridView1

@@ -119,7 +119,7 @@ Public Class FindVoch
     Private Sub DataGridView1_Scroll(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ScrollEventArgs) Handles DataGridView1.Scroll
         If DataGridView1.SelectedRows.Count > 0 AndAlso DataGridView1.SelectedRows(0).Index <> (DataGridView1.Rows.Count - 1) Then
             With DataGridView1
-                TextBox2.Text = .Rows(0).Cells(1).Value
+                TextBox2.Text = .SelectedRows(0).Cells(1).Value
             End With
         End If
     End Sub
