@@ -41,8 +41,8 @@ Module TestDb
     End Function
 
     ''' <summary>
-    ''' Once a form of type T is shown, runs act on the last shown one from a timer, so that a test can answer a
-    ''' window opened with ShowDialog.
+    ''' Once a form of type T is shown, runs act on the last shown one from a timer, so that a test
+    ''' can answer a window opened with ShowDialog.
     ''' </summary>
     Function WhenShown(Of T As Form)(ByVal act As Action(Of T)) As Timer
         Dim tm As New Timer With {.Interval = 100}
