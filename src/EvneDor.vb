@@ -192,9 +192,9 @@ Public Class EvneDor
             mRow.Item("rate") = calcDiv(Val(mRow.Item("amount")), Val(mRow.Item("qty")))
         Next
         On Error Resume Next
-        ' Any error while summing leaves the previous total text in place, because it is skipped.
-        tbalqty.Text = dtTable.Compute("sum(qty)", "")
-        tbalamnt.Text = dtTable.Compute("sum(amount)", "")
+        ' With no rows the sums are null, and the totals are left blank.
+        tbalqty.Text = dtTable.Compute("sum(qty)", "").ToString()
+        tbalamnt.Text = dtTable.Compute("sum(amount)", "").ToString()
         On Error GoTo 0
 
         Dim mainContents As String = ""

@@ -65,7 +65,7 @@ Public Class EvneDorTests
         End Using
     End Sub
 
-    <Test> Sub Show_TakesTheCheckedBranchesAndTheChosenProject()
+    <Test> Sub Show_TakesTheCheckedBranchesAndTheChosenProject_ABlankRangeBlanksTheTotals()
         Reset(Rows)
         Using f As New EvneDor
             f.Show()
@@ -75,6 +75,8 @@ Public Class EvneDorTests
             Assert.AreEqual("1,A100,Cement,2,25,50;2,B200,Steel,3,33.33,100;3,D400,Rock,4,10,40", Cells(Shown(f, #12/1/2026#, #12/31/2026#)))
             f.BranchList.SetItemChecked(0, False)
             Assert.AreEqual("1,D400,Rock,4,10,40", Cells(Shown(f, #12/1/2026#, #12/31/2026#)))
+            Shown(f, #1/1/2025#, #1/31/2025#)
+            Assert.AreEqual("", f.tbalqty.Text & f.tbalamnt.Text)
         End Using
     End Sub
 
