@@ -109,11 +109,15 @@ Public Class FindWind
                     End If
                 End If
 
+                ' Setting TextBox1 searches again and rebinds the grid, and RowEnter then rewrites
+                ' TextBox2, so the chosen value is put back after it.
+                Dim mSele As String = TextBox2.Text
                 If IsDBNull(.SelectedRows(0).Cells(1).Value) Then
                     TextBox1.Text = ""
                 Else
                     TextBox1.Text = .SelectedRows(0).Cells(1).Value
                 End If
+                TextBox2.Text = mSele
 
             End With
         End If
@@ -213,7 +217,8 @@ Public Class FindWind
             ' With sHelpQuery "select code,name from t", sHelpCond1 "active=1" and the search
             ' "ab", the text becomes "select code,name from t where active=1  and (name like
             ' '%ab%') ".
-            sHelpRSet = sHelpRSet & " where " & sHelpCond1 & " " & sHelpCond2
+            ' A blank sHelpCond1 gives "where true  and (...)".
+            sHelpRSet = sHelpRSet & " where " & IIf(Len(Trim(sHelpCond1)) = 0, "true", sHelpCond1) & " " & sHelpCond2
         End If
         ' sHelpQuery2 always sits between the filter and the order by clause.
         sHelpRSet = sHelpRSet & " " & sHelpQuery2 & " order by " & sHelpOrder
