@@ -108,8 +108,9 @@ Public Class FindVoch
     Private Sub DataGridView1_DoubleClick1(ByVal sender As Object, ByVal e As System.EventArgs) Handles DataGridView1.DoubleClick
         If DataGridView1.SelectedRows.Count > 0 AndAlso DataGridView1.SelectedRows(0).Index <> (DataGridView1.Rows.Count - 1) Then
             With DataGridView1
-                TextBox2.Text = .SelectedRows.Item(0).Cells(1).Value
+                ' TextBox1 is set first: its search rebinds the grid and RowEnter rewrites TextBox2.
                 TextBox1.Text = .SelectedRows.Item(0).Cells(1).Value
+                TextBox2.Text = TextBox1.Text
             End With
         End If
         sHelpSele = True

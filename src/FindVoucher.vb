@@ -72,8 +72,9 @@ Public Class FindVoucher
     Private Sub DataGridView1_DoubleClick1(ByVal sender As Object, ByVal e As System.EventArgs) Handles DataGridView1.DoubleClick
         With DataGridView1
             If .SelectedRows.Count > 0 AndAlso .SelectedRows(0).Index <> (DataGridView1.Rows.Count - 1) Then
-                TextBox2.Text = .SelectedRows(0).Cells(1).Value
+                ' TextBox1 is set first: its search rebinds the grid and RowEnter rewrites TextBox2.
                 TextBox1.Text = .SelectedRows(0).Cells(1).Value
+                TextBox2.Text = TextBox1.Text
             End If
         End With
         sHelpSele = True
@@ -139,7 +140,7 @@ Public Class FindVoucher
 
     Private Sub TextBox1_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox1.TextChanged
         If Len(Trim(TextBox1.Text)) > 0 Then
-            sHelpCond2 = " and (b.acctdesc like '%" & Replace(Replace(Trim(TextBox1.Text), "\", "\\"), "'", "''") & "%') "
+            sHelpCond2 = " and (" & sHelpColName & " like '%" & Replace(Replace(Trim(TextBox1.Text), "\", "\\"), "'", "''") & "%') "
         Else
             sHelpCond2 = ""
         End If

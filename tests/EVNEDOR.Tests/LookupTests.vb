@@ -22,6 +22,25 @@ Public Class LookupTests
         Assert.AreEqual("Find : Cash Accounts:B1,C1", listed)
     End Sub
 
+    Private Shared Sub DoubleClick(ByVal grid As DataGridView, ByVal row As Integer)
+        grid.CurrentCell = grid.Rows(row).Cells(0)
+        GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(grid, {EventArgs.Empty})
+    End Sub
+
+    <Test> Sub FindWind_DoubleClickReturnsTheChosenRow_AnOpenerWithoutABaseConditionSearches()
+        Reset(Accounts & "insert into glaccts (brancode,acctcode,acctdesc,accttype,ctrldetl) values (1,'M1','Main','BANK',2);")
+        WhenShown(Of FindWind)(Sub(w) DoubleClick(w.DataGridView1, 2))
+        Assert.AreEqual("M1", HelpShow("CASHCODE", "", "OLD", "acctcode"))
+        sHelpQuery = "select acctcode,acctdesc from glaccts "
+        sHelpCond1 = ""
+        sHelpRSet = sHelpQuery & " order by " & sHelpOrder
+        Using f As New FindWind
+            f.Show()
+            f.TextBox1.Text = "main"
+            Assert.AreEqual("B1,M1", Column(f.DataGridView1, 0))
+        End Using
+    End Sub
+
     <Test> Sub HelpShow_TypingFilters_EnterReturnsTheCode_CancelOrAnUnknownCodeReturnsTheCurrentValue()
         Reset(Accounts)
         Answer("hand", "{ENTER}")
@@ -102,7 +121,7 @@ Public Class LookupTests
 
     <Test> Sub FindVoch_ListsTheTypeFromItsMasterTable_SearchesByRemarks()
         Reset("insert into glmast (brancode,vochtype,vochno,vochdate,remarks) values (1,'JV','G1','2026-12-01','rent'),(1,'RV','G2','2026-12-01','rent');" &
-              "insert into pomast values (1,'PUR','P1','2026-12-01','steel bars',0),(1,'PUR','P2','2026-12-02','cement bags',null),(1,'PUR','P3','2026-12-02','cement',1),(2,'PUR','P4','2026-12-02','cement',0);" &
+              "insert into pomast values (1,'PUR','P1','2026-12-01','steel bars for P2',0),(1,'PUR','P2','2026-12-02','cement bags',null),(1,'PUR','P3','2026-12-02','cement',1),(2,'PUR','P4','2026-12-02','cement',0);" &
               "insert into icmast values (1,'DSP','I1','2026-12-01','issue',0);insert into mopmast values (1,'RO','M1','2026-12-01','order',0);" &
               "insert into invcmast values (1,'INV','V1','2026-12-01','invoice',0);")
         Dim listed As New List(Of String)
@@ -111,23 +130,29 @@ Public Class LookupTests
         Next
         CollectionAssert.AreEqual({"G1", "P1,P2", "I1", "M1", "V1"}, listed)
         Assert.AreEqual("P2", FindVoch("PUR", Sub(w) w.TextBox1.Text = "cement"))
+        Assert.AreEqual("P2", FindVoch("PUR", Sub(w) DoubleClick(w.DataGridView1, 1)))
     End Sub
 
-    <Test> Sub FindVoucher_ListsGLLinesWithNamesAndSplitsDebitCredit_SearchesByAccount()
+    <Test> Sub FindVoucher_ListsGLLinesWithNamesAndSplitsDebitCredit_SearchesByNumber()
         Reset(Accounts & "insert into gltran (brancode,vochtype,vochno,vochdate,acctcode,drcrtype,amount,iscancel) values " &
               "(1,'JV','J1','2026-12-01','C1','D',100,0),(1,'JV','J1','2026-12-01','S1','C',100,0),(1,'JV','J2','2026-12-02','B1','D',50,null)," &
-              "(1,'JV','J3','2026-12-02','B1','D',70,1),(1,'RV','R1','2026-12-02','B1','D',70,0),(2,'JV','J4','2026-12-02','C4','D',70,0);")
+              "(1,'JV','J3','2026-12-02','B1','D',70,1),(1,'RV','R1','2026-12-02','B1','D',70,0),(2,'JV','J4','2026-12-02','C4','D',70,0),(1,'JV','J12','2026-11-30','S1','C',5,0);")
         sHelpCurrValu = "JV"
         Dim listed As String = Nothing
         WhenShown(Of FindVoucher)(Sub(w)
                                       listed = String.Join(";", Enumerable.Range(1, 5).Select(Function(c) Column(w.DataGridView1, c)))
-                                      w.TextBox1.Text = "sales"
+                                      w.TextBox1.Text = "J2"
                                       w.cmdOK.PerformClick()
                                   End Sub)
         Using f As New FindVoucher
             f.ShowDialog()
         End Using
+        Assert.AreEqual("J2", sHelpText)
+        Assert.AreEqual("J12,J1,J1,J2;S1,C1,S1,B1;Sales,Cash in hand,Sales,Bank Main;0.00,100.00,0.00,50.00;5.00,0.00,100.00,0.00", listed)
+        WhenShown(Of FindVoucher)(Sub(w) DoubleClick(w.DataGridView1, 1))
+        Using f As New FindVoucher
+            f.ShowDialog()
+        End Using
         Assert.AreEqual("J1", sHelpText)
-        Assert.AreEqual("J1,J1,J2;C1,S1,B1;Cash in hand,Sales,Bank Main;100.00,0.00,50.00;0.00,100.00,0.00", listed)
     End Sub
 End Class
