@@ -31,7 +31,7 @@ Public Class EvneDor
         End Select
     End Function
 
-    Private Sub GLTranlist_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub EvneDor_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim mStr As String
         Dim FileVersionInfo As Object
         Dim AssemblyName As System.Reflection.AssemblyName = Me.GetType().Assembly.GetName()
@@ -64,7 +64,7 @@ Public Class EvneDor
         cmdPrnt.Visible = cmdPrvw.Visible
         cmdPrvw.Enabled = True
         cmdPrnt.Enabled = cmdPrvw.Enabled
-        CompanyProfileToolStripMenuItem.Visible = AlowExport
+        ExportToExcelToolStripMenuItem.Visible = AlowExport
 
         ' A missing or unreadable date file leaves mdatefm or mdateto unchanged.
         On Error Resume Next
@@ -127,13 +127,13 @@ Public Class EvneDor
             mRecCount = IIf(IsDBNull(dtReader.Rows(0).Item("cnt")), 0, dtReader.Rows(0).Item("cnt"))
         End If
         sbranlist = ""
-        For Each chkDate As Object In BranchList.CheckedItems
+        For Each chkBran As Object In BranchList.CheckedItems
             If Len(Trim(sbranlist)) <> 0 Then
                 sbranlist = sbranlist & ","
             End If
             ' Only the first character of each checked item is kept. For example, "1 - Main" and
             ' "2 - North" give "1,2".
-            sbranlist = sbranlist & Strings.Left(UCase(chkDate.ToString), 1)
+            sbranlist = sbranlist & Strings.Left(UCase(chkBran.ToString), 1)
         Next
 
         mdatefm = CDate(Format(datefm.Value, sDTDefaultFMT).ToString)
@@ -214,7 +214,7 @@ Public Class EvneDor
     Private Sub cmdPrnt_Click(sender As Object, e As EventArgs) Handles cmdPrnt.Click
         WebBrowser1.ShowPrintDialog()
     End Sub
-    Private Sub cmdXLS_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CompanyProfileToolStripMenuItem.Click
+    Private Sub cmdXLS_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExportToExcelToolStripMenuItem.Click
         ' The statement is written as its HTML table, which Excel opens as a sheet. Before Show
         ' there is nothing to write.
         If dtTable Is Nothing Then Exit Sub
@@ -234,7 +234,7 @@ Public Class EvneDor
             Exit Sub
         End If
     End Sub
-    Private Sub GLTranlist_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Disposed
+    Private Sub EvneDor_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Disposed
         Me.Cursor = Cursors.Default
     End Sub
 
@@ -242,7 +242,7 @@ Public Class EvneDor
         Me.Close()
     End Sub
 
-    Private Sub CompanyProfileToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles CompanyProfileToolStripMenuItem.Click
+    Private Sub ExportToExcelToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ExportToExcelToolStripMenuItem.Click
 
     End Sub
 

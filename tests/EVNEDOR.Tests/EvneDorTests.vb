@@ -128,7 +128,7 @@ Public Class EvneDorTests
             f.BranAll.PerformClick()
             Dim t = Shown(f, #12/1/2026#, #12/31/2026#)
             Answer(xls, "{ENTER}")
-            f.CompanyProfileToolStripMenuItem.PerformClick()
+            f.ExportToExcelToolStripMenuItem.PerformClick()
             Dim cells = Text.RegularExpressions.Regex.Matches(File.ReadAllText(xls), "<td[^>]*>(.*?)</td>").Cast(Of Text.RegularExpressions.Match).Select(Function(m) m.Groups(1).Value)
             Dim expected = t.Columns.Cast(Of DataColumn).Select(Function(c) c.ColumnName).
                 Concat(t.Rows.Cast(Of DataRow).SelectMany(Function(r) r.ItemArray.Select(Function(v) v.ToString()))).
@@ -149,19 +149,19 @@ Public Class EvneDorTests
                                          opened = True
                                          d.Close()
                                      End Sub)
-                f.CompanyProfileToolStripMenuItem.PerformClick()
+                f.ExportToExcelToolStripMenuItem.PerformClick()
             End Using
             Assert.IsFalse(opened)
             Shown(f, #12/1/2026#, #12/31/2026#)
             WhenShown(Of Form)(Sub(d) d.Close())
-            f.CompanyProfileToolStripMenuItem.PerformClick()
+            f.ExportToExcelToolStripMenuItem.PerformClick()
             Assert.IsFalse(File.Exists(xls))
-            Assert.IsTrue(f.CompanyProfileToolStripMenuItem.Available)
+            Assert.IsTrue(f.ExportToExcelToolStripMenuItem.Available)
         End Using
         sAccess = "1111000"
         Using f As New EvneDor
             f.Show()
-            Assert.IsFalse(f.CompanyProfileToolStripMenuItem.Available)
+            Assert.IsFalse(f.ExportToExcelToolStripMenuItem.Available)
         End Using
     End Sub
 End Class
