@@ -105,11 +105,11 @@ Public Class FindStck
     End Sub
 
     Private Sub DataGridView1_CellDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridView1.CellDoubleClick
-        If DataGridView1.Rows.Count <= 0 OrElse e.RowIndex < 0 Then GoTo oye
+        If DataGridView1.Rows.Count <= 0 OrElse e.RowIndex < 0 Then GoTo ReturnSelection
         With DataGridView1
             TextBox2.Text = .Rows(e.RowIndex).Cells.Item("RefNo").Value
         End With
-oye:
+ReturnSelection:
         sHelpSele = True
         sHelpText = TextBox2.Text
         Me.Close()

@@ -105,7 +105,7 @@ Public Class FindVoch
             .MultiSelect = False
         End With
     End Sub
-    Private Sub DataGridView1_DoubleClick1(ByVal sender As Object, ByVal e As System.EventArgs) Handles DataGridView1.DoubleClick
+    Private Sub DataGridView1_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles DataGridView1.DoubleClick
         If DataGridView1.SelectedRows.Count > 0 AndAlso DataGridView1.SelectedRows(0).Index <> (DataGridView1.Rows.Count - 1) Then
             With DataGridView1
                 ' TextBox1 is set first: its search rebinds the grid and RowEnter rewrites TextBox2.

@@ -3,7 +3,7 @@ Public Class FindVoucher
     Dim dtHelpData As DataTable
     Dim helpacti As Integer
     Dim colwidth As Integer
-    Private Sub frmFindVoch_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
+    Private Sub frmFindVoucher_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         helpacti = 0
         sHelpSele = False
         Me.Text = sHelpCapt
@@ -33,7 +33,7 @@ Public Class FindVoucher
         TextBox1.Focus()
     End Sub
 
-    Private Sub frmFindVoch_Activated(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Activated
+    Private Sub frmFindVoucher_Activated(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Activated
         TextBox1.Focus()
     End Sub
 
@@ -69,7 +69,7 @@ Public Class FindVoucher
         End With
     End Sub
 
-    Private Sub DataGridView1_DoubleClick1(ByVal sender As Object, ByVal e As System.EventArgs) Handles DataGridView1.DoubleClick
+    Private Sub DataGridView1_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles DataGridView1.DoubleClick
         With DataGridView1
             If .SelectedRows.Count > 0 AndAlso .SelectedRows(0).Index <> (DataGridView1.Rows.Count - 1) Then
                 ' TextBox1 is set first: its search rebinds the grid and RowEnter rewrites TextBox2.
@@ -126,7 +126,7 @@ Public Class FindVoucher
         End If
     End Sub
 
-    Private Sub frmFindVoch_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+    Private Sub frmFindVoucher_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         If e.KeyCode = Keys.Enter Then
             sHelpSele = True
             sHelpText = TextBox2.Text

@@ -87,7 +87,7 @@ Public Class FindWind
 
     End Sub
 
-    Private Sub DataGridView1_DoubleClick1(ByVal sender As Object, ByVal e As System.EventArgs) Handles DataGridView1.DoubleClick
+    Private Sub DataGridView1_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles DataGridView1.DoubleClick
 
         ' When no row qualifies, the form still closes as a selection and returns whatever
         ' TextBox2 already holds.
