@@ -13,7 +13,7 @@ Public Class EvneDor
         ' and date pickers. Every other key and control keeps the default handling.
         Select Case msg.WParam.ToInt32()
             Case Keys.Enter
-                Select Case Me.ActiveControl.GetType().Name.Trim().ToString().ToUpper
+                Select Case Me.ActiveControl.GetType().Name.ToUpper
                     Case "TextBox".ToUpper
                         SendKeys.Send("{tab}")
                         Return True
@@ -33,7 +33,6 @@ Public Class EvneDor
 
     Private Sub EvneDor_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim mStr As String
-        Dim FileVersionInfo As Object
         Dim AssemblyName As System.Reflection.AssemblyName = Me.GetType().Assembly.GetName()
         Dim strApplicationName As String = AssemblyName.Name
         Dim strFileName As String = strApplicationName + ".dll"
@@ -42,8 +41,7 @@ Public Class EvneDor
 
         mStr = ""
         If File.Exists(sComponentPath & "\" & strFileName) Then
-            FileVersionInfo = System.Diagnostics.FileVersionInfo.GetVersionInfo(sComponentPath & "\" & strFileName)
-            mStr = FileVersionInfo.FileVersion.ToString()
+            mStr = FileVersionInfo.GetVersionInfo(sComponentPath & "\" & strFileName).FileVersion.ToString()
         End If
         ' The release shown is the file version of the assembly's dll in sComponentPath. It is
         ' empty when that file is absent.
@@ -86,8 +84,8 @@ Public Class EvneDor
         End With
 
         ' Values pass through sDTDefaultFMT text, so only the parts that format shows survive.
-        datefm.Value = CDate(Format(mdatefm, sDTDefaultFMT).ToString)
-        dateto.Value = CDate(Format(mdateto, sDTDefaultFMT).ToString)
+        datefm.Value = CDate(Format(mdatefm, sDTDefaultFMT))
+        dateto.Value = CDate(Format(mdateto, sDTDefaultFMT))
 
         Me.Tag = sFormpara
 
@@ -136,8 +134,8 @@ Public Class EvneDor
             sbranlist = sbranlist & Strings.Left(UCase(chkBran.ToString), 1)
         Next
 
-        mdatefm = CDate(Format(datefm.Value, sDTDefaultFMT).ToString)
-        mdateto = CDate(Format(dateto.Value, sDTDefaultFMT).ToString)
+        mdatefm = CDate(Format(datefm.Value, sDTDefaultFMT))
+        mdateto = CDate(Format(dateto.Value, sDTDefaultFMT))
 
         On Error Resume Next
         ' Dates are saved in sDtQuery format, to be read back by CDate on the next load. Write
@@ -178,7 +176,6 @@ Public Class EvneDor
         mQuery = mQuery & "having sum(abs(a.qty)*a.drcrsign)<>0 "
         mQuery = mQuery & "order by a.itemcode "
 
-        dtTable = New DataTable("RptTable")
         dtTable = getdataseq(dsnCompType, DBFunctions.dsnCompStr, mQuery, New MySql.Data.MySqlClient.MySqlParameter("@branlist", sbranlist))
         ' "0 as Rate" arrives as a whole-number column, so Rate is made a Double column before it is
         ' filled.
@@ -291,8 +288,7 @@ Public Class EvneDor
     ''' Builds a self-contained HTML statement from the table, then appends a total row taken from
     ''' the total text boxes. A null table throws ArgumentNullException.
     ''' </summary>
-    Private Function ConvertToHtmlFile(ByVal myTable As DataTable) As [String]
-        Dim myString As String = ""
+    Private Function ConvertToHtmlFile(ByVal myTable As DataTable) As String
         Dim myHtml As New StringBuilder()
 
         If myTable Is Nothing Then
@@ -347,9 +343,8 @@ Public Class EvneDor
                 Else
                     myHtml.Append("<td align='left' valign='top' style='border: solid 1px blue;'>")
                 End If
-                ' DBNull values become empty text through ToString, so they reach the blank test
-                ' and are written as &nbsp;.
-                If IsDBNull(myRow(myColumn.ColumnName).ToString()) Then
+                ' DBNull values and blank text are both written as &nbsp;.
+                If IsDBNull(myRow(myColumn.ColumnName)) Then
                     myHtml.Append("&nbsp;")
                 ElseIf Len(Trim(myRow(myColumn.ColumnName).ToString())) <= 0 Then
                     myHtml.Append("&nbsp;")
@@ -385,9 +380,7 @@ Public Class EvneDor
         myHtml.Append("</body>")
         myHtml.Append("</html>")
 
-        myString = myHtml.ToString()
-
-        Return myString
+        Return myHtml.ToString()
     End Function
 
 End Class
