@@ -59,7 +59,6 @@ Public Class FindStck
             sHelpRSet = Trim(Replace(sHelpRSet, "select ", "select " & mTopFindNumbers))
         End If
 
-        dtHelpData = New DataTable("HelpData")
         dtHelpData = getdata(dsnCompType, dsnCompStr, sHelpRSet)
 
         DataGridView1.DataSource = dtHelpData.DefaultView

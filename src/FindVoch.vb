@@ -61,8 +61,6 @@ Public Class FindVoch
 
         sHelpRSet = sHelpQuery & "where " & sHelpCond1 & " " & sHelpCond2 & " order by " & sHelpOrder
 
-        dtHelpData = New DataTable("HelpData")
-
         dtHelpData = getdata(dsnCompType, dsnCompStr, sHelpRSet)
 
         DataGridView1.DataSource = dtHelpData.DefaultView
@@ -175,7 +173,6 @@ Public Class FindVoch
         End If
         sHelpRSet = sHelpQuery & "where " & sHelpCond1 & " " & sHelpCond2 & " " & sHelpQuery2 & " order by " & sHelpOrder
 
-        dtHelpData = New DataTable("HelpData")
         dtHelpData = getdata(dsnCompType, dsnCompStr, sHelpRSet)
         DataGridView1.DataSource = dtHelpData.DefaultView
     End Sub

@@ -19,7 +19,6 @@ Public Class FindVoucher
         sHelpOrder = "a.vochdate,a.vochno"
         sHelpColName = "a.vochno"
         sHelpRSet = sHelpQuery & "where " & sHelpCond1 & " " & sHelpCond2 & " order by " & sHelpOrder
-        dtHelpData = New DataTable("HelpData")
         dtHelpData = getdata(dsnCompType, dsnCompStr, sHelpRSet)
         DataGridView1.DataSource = dtHelpData.DefaultView
         SetupGridView()
@@ -145,7 +144,6 @@ Public Class FindVoucher
             sHelpCond2 = ""
         End If
         sHelpRSet = sHelpQuery & "where " & sHelpCond1 & " " & sHelpCond2 & " " & sHelpQuery2 & " order by " & sHelpOrder
-        dtHelpData = New DataTable("HelpData")
         dtHelpData = getdata(dsnCompType, dsnCompStr, sHelpRSet)
         DataGridView1.DataSource = dtHelpData.DefaultView
     End Sub

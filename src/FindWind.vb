@@ -18,7 +18,6 @@ Public Class FindWind
 
         Me.Text = sHelpCapt
 
-        dtFindHelpData = New DataTable("HelpData")
         dtFindHelpData = getdata(dsnCompType, dsnCompStr, sHelpRSet)
 
         Me.DataGridView1.DataSource = dtFindHelpData.DefaultView
@@ -57,8 +56,7 @@ Public Class FindWind
     Private Sub frmFindWind_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
         TextBox1.Focus()
     End Sub
-    'added to fix the datagrid view in the current form 
-    'used in the file FindWind.vb
+    ' Styles the grid's header and cells and sets the widths of the first two columns.
     Private Sub SetupGridView()
 
         Dim s As DataGridViewCellStyle = DataGridView1.ColumnHeadersDefaultCellStyle
@@ -223,7 +221,6 @@ Public Class FindWind
         ' sHelpQuery2 always sits between the filter and the order by clause.
         sHelpRSet = sHelpRSet & " " & sHelpQuery2 & " order by " & sHelpOrder
 
-        dtFindHelpData = New DataTable("HelpData")
         ' The table is queried again on every keystroke.
         dtFindHelpData = getdata(dsnCompType, dsnCompStr, sHelpRSet)
 

@@ -11,7 +11,7 @@ Module GLModule
         mSQuery = "select max(vochno) as MaxVochno "
         mSQuery = mSQuery & "from glmast "
         ' Quotes in the type are doubled so they stay inside the SQL string literal.
-        mSQuery = mSQuery & "where vochtype='" & Replace(CStr(mvochtype), "'", "''") & "' "
+        mSQuery = mSQuery & "where vochtype='" & Replace(mvochtype, "'", "''") & "' "
         mSQuery = mSQuery & "and left(vochno,4)='" & Format(mvochdate, "yyMM") & "' "
 
         mtable = getdata(dsnCompType, dsnCompStr, mSQuery)
@@ -34,28 +34,17 @@ Module GLModule
 #Region "FUNCTIONS GET VALUES"
     
     Public Function GetAcctGroup() As DataTable
-        Dim mtable As DataTable
-        mtable = getdata(dsnCompType, dsnCompStr, "select acctgroup from glacctgroup order by acctgroup")
-        Return mtable
+        Return getdata(dsnCompType, dsnCompStr, "select acctgroup from glacctgroup order by acctgroup")
     End Function
     Public Function GetAcctType(ByVal code) As DataTable
-        Dim mtable As DataTable
-        mtable = getdata(dsnCompType, dsnCompStr, "select AcctType from glAcctType order by accttype")
-
-        Return mtable
+        Return getdata(dsnCompType, dsnCompStr, "select AcctType from glAcctType order by accttype")
     End Function
     Public Function GetCtrlAccounts() As DataTable
-        Dim mtable As DataTable
-        mtable = getdata(dsnCompType, dsnCompStr, "select acctdesc,acctcode from glaccts where ctrldetl=1 order by acctdesc")
-
-        Return mtable
+        Return getdata(dsnCompType, dsnCompStr, "select acctdesc,acctcode from glaccts where ctrldetl=1 order by acctdesc")
     End Function
     
     Public Function GetAccountCode() As DataTable
-        Dim mtable As DataTable
-        mtable = getdata(dsnCompType, dsnCompStr, "select acctcode from glaccts where (iscancel is null or iscancel<=0) order by acctcode")
-
-        Return mtable
+        Return getdata(dsnCompType, dsnCompStr, "select acctcode from glaccts where (iscancel is null or iscancel<=0) order by acctcode")
     End Function
 #End Region
 

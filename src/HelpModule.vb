@@ -215,7 +215,6 @@ Module HelpModule
             Dim helpwind As New FindWind
             helpwind.ShowDialog()
         End If
-        HelpShow = sHelpSele
         ' On cancel the caller's field value is returned unchanged.
         If sHelpSele = True Then
             HelpShow = sHelpText
