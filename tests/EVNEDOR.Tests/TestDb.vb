@@ -20,13 +20,13 @@ Module TestDb
         Global.EVNEDOR.My.Settings("MyConnStr") = "Server=localhost;Port=33061;Database=enadb2000;User ID=evnedor;Password=evnedor"
         Using conn As New MySqlConnection(Global.EVNEDOR.My.Settings.MyConnStr)
             conn.Open()
-            Dim empty As String = ""
+            Dim emptyTables As String = ""
             Using rd = New MySqlCommand("show tables", conn).ExecuteReader()
                 While rd.Read()
-                    empty &= "truncate table " & rd.GetString(0) & ";"
+                    emptyTables &= "truncate table " & rd.GetString(0) & ";"
                 End While
             End Using
-            Call New MySqlCommand(empty & "insert into adbranches values (1,'Main'),(2,'North');" &
+            Call New MySqlCommand(emptyTables & "insert into adbranches values (1,'Main'),(2,'North');" &
                 "insert into glprojects values (10,'Tower'),(20,'Bridge');" & sql, conn).ExecuteNonQuery()
         End Using
         LoadSession()
